@@ -143,12 +143,12 @@ Module Common
         ''' <summary>
         ''' Reference to a live control. Every copy of this structure points at the same control.
         ''' </summary>
-        Public controlHandle As StatusIndicator
+        Public controlHandle As TextIndicator
         Public title As String
         Public selections As String()
         Public selectionColours As Color()
 
-        Public Sub New(byteos As Integer, bitos As Integer, bitmask As Byte, handle As StatusIndicator, title As String, selections As String(), selectionColours As Color())
+        Public Sub New(byteos As Integer, bitos As Integer, bitmask As Byte, handle As TextIndicator, title As String, selections As String(), selectionColours As Color())
             Me.byteos = byteos
             Me.bitos = bitos
             Me.bitmask = bitmask

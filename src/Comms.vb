@@ -16,7 +16,7 @@ Imports System.Net.Sockets
 Module Comms
 
     Public WithEvents SerialPort1 As New SerialPort
-    Public WithEvents BackgroundWorker1 As New BackgroundWorker
+    Public WithEvents BackgroundWorker1 As New BackgroundWorker With {.WorkerSupportsCancellation = True}
     Public Event MsgAvailable(ByVal msg() As Byte)
     Public Event MsgText(ByVal text As String)
     Public Event UpdateConnectionStatus()
@@ -178,14 +178,14 @@ Module Comms
                         client.Client.Bind(localEndPoint)
                         If IsNothing(packetWF121) Then
                             Debug.Print("connect normal")
-                            client.Connect("192.168.1.1", 8080)
+                            client.Connect(My.Settings.DeviceAddress, 8080)
                             connStreamWifi = client.GetStream
                             connStreamWifi.ReadTimeout = 10000
                             BackgroundWorker1.RunWorkerAsync(connStreamWifi)
                             ConnectionState = True
                         Else
                             Debug.Print("connect cfg len=" & packetWF121.Length)
-                            client.Connect("192.168.1.1", 4321)
+                            client.Connect(My.Settings.DeviceAddress, 4321)
                             Dim tcpstream As NetworkStream = client.GetStream
                             Thread.Sleep(20)
                             tcpstream.Write(packetWF121, 0, packetWF121.Length)

@@ -1,9 +1,6 @@
 Partial Module ParameterBuilder
 
 
-    Public Const FLASH_READ_CONTROLLER_FACTORYCAL As Integer = 10
-    Public Const FLASH_WRITE_CONTROLLER_FACTORYCAL As Integer = 11
-    Public Const FLASH_DEFAULT_CONTROLLER_CAL As Integer = 12
 
 
     ''' <summary>

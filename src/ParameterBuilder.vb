@@ -50,4 +50,65 @@ Partial Module ParameterBuilder
     Private popupForm As FormPopup
     Private callingForm As FormMain
     Private t As New Timer
+
+    ''' <summary>
+    ''' Shows message in a FormPopup centred over caller; the timer t closes it after interval ms.
+    ''' </summary>
+    Public Sub ShowPopup(ByVal caller As FormMain, ByVal message As String, Optional ByVal interval As Integer = 1500)
+        callingForm = caller
+        If IsNotDisposed(popupForm) Then popupForm.Close()
+        popupForm = New FormPopup
+        popupForm.Text = callingForm.Text
+        popupForm.LblMessage.Text = message
+        popupForm.Location = New Point(callingForm.Left + (callingForm.Width - popupForm.Width) \ 2,
+                                       callingForm.Top + (callingForm.Height - popupForm.Height) \ 2)
+        popupForm.Show(callingForm)
+        RemoveHandler t.Tick, AddressOf Timer1Tick
+        AddHandler t.Tick, AddressOf Timer1Tick
+        t.Interval = interval
+        t.Start()
+    End Sub
+
+    ''' <summary>
+    ''' Clears the seven chart set tables and runs DefineChartSets_hw{hwType}_comms{commsRev}, or
+    ''' DefineChartSets_default where no such sub exists.
+    ''' </summary>
+    Public Sub DefineChartSets(ByVal hwType As Integer, ByVal commsRev As Integer)
+        chartSetParameters.Clear()
+        chartSetScales.Clear()
+        chartSetOffsets.Clear()
+        chartSetMap.Clear()
+        chartSetEnable.Clear()
+        chartSetAttribs.Clear()
+        chartSetAutoOffsets.Clear()
+        Dim define As Reflection.MethodInfo = GetType(ParameterBuilder).GetMethod("DefineChartSets_hw" & hwType & "_comms" & commsRev)
+        If define Is Nothing Then
+            DefineChartSets_default()
+        Else
+            define.Invoke(Nothing, Nothing)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The parameters of the status frame (group "General") and the camera's Shooting Mode (group
+    ''' "Camera"), whose choice list starts with a dummy entry.
+    ''' </summary>
+    Public Sub DefineParameters_default()
+        parameterArray.Add("Battery Voltage", New ParameterStructure(0, ATTRIB_STATUS, 8, 2, 2, False, 100, "0.00", "V", PARAM))
+        parameterArray.Add("Temperature", New ParameterStructure(0, ATTRIB_STATUS, 8, 4, 2, True, 10, "0.0", "C", PARAM))
+        parameterArray.Add("Pressure", New ParameterStructure(0, ATTRIB_STATUS, 8, 6, 2, False, 10, "0.0", "hPa", PARAM))
+        parameterArray.Add("Shooting Mode", New ParameterStructure(0, &H20, 3, 2, 1, False, 1, "0", "", CONFIG))
+        parameterChoice.Add("Shooting Mode", {"", "Single", "Burst", "Timelapse", "Video", "Off"})
+        parameterSets.Add("General", {"Battery Voltage", "Temperature", "Pressure"})
+        parameterSets.Add("Camera", {"Shooting Mode"})
+        parameterSetOrder = {"General", "Camera"}
+    End Sub
+
+    ''' <summary>
+    ''' The battery gauge of the status row.
+    ''' </summary>
+    Public Sub DefineBarGraphs_default()
+        barGraphArray.Add(New BarGraphStructure("Battery Voltage", New BarIndicator, "Battery", "V", "N1", 8, 13, 10, 11.1,
+                                                colours.red, colours.orange, colours.green, 60, 50, 220))
+    End Sub
 End Module

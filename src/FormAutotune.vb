@@ -1,0 +1,10 @@
+''' <summary>
+''' Declared in Common (autotuneForm); nothing opens it yet.
+''' </summary>
+Public Class FormAutotune
+    Inherits Form
+
+    Public Sub New()
+        Text = "Autotune"
+    End Sub
+End Class
