@@ -40,11 +40,10 @@ Public Class LinkTests
             ConnectBluetooth(peer)
             Dim popup As FormPopup = Nothing
             Assert.True(Pump(Function()
-                                 popup = Application.OpenForms.OfType(Of FormPopup).FirstOrDefault()
+                                 popup = Application.OpenForms.OfType(Of FormPopup).FirstOrDefault(Function(p) p.Owner Is form)
                                  Return popup IsNot Nothing
                              End Function))
             Assert.Equal("Connected", popup.LblMessage.Text)
-            Assert.Same(form, popup.Owner)
             Assert.True(Pump(Function() popup.IsDisposed))
             EndLink(peer)
         End Using
