@@ -12,8 +12,19 @@ Public Class LinkTests
         End Using
         SerialPortName = "/dev/no-such-port"
         ConnectionType = 2
-        Assert.Equal({"Error"}, DismissMessages(AddressOf Connect))
+        Assert.Equal({"Error"}, AnswerDialogs("MessageBoxForm", "OK", AddressOf Connect))
         Assert.False(ConnectionState)
+    End Sub
+
+    <Fact>
+    Public Sub BluetoothSelectTakesTheChosenDeviceAndCancelClearsTheChoice()
+        Environment.SetEnvironmentVariable("PRILETOR_BT_DEVICES", "Device=127.0.0.1:5999")
+        AnswerDialogs("SelectBluetoothDeviceDialog", "OK", AddressOf BluetoothSelect)
+        Assert.Equal(1, ConnectionType)
+        Assert.Equal("127.0.0.1:5999", BTAddress.ToString())
+        AnswerDialogs("SelectBluetoothDeviceDialog", "Cancel", AddressOf BluetoothSelect)
+        Assert.Equal(0, ConnectionType)
+        Assert.Null(BTAddress)
     End Sub
 
     <Fact>
@@ -86,7 +97,7 @@ Public Class LinkTests
     <Fact>
     Public Sub WifiLinkConnectsToTheDeviceAddressOnlyWhileTheNetworkIsThere()
         UseLoopbackWifi(Nothing)
-        Assert.Equal({"Warning"}, DismissMessages(AddressOf Connect))
+        Assert.Equal({"Warning"}, AnswerDialogs("MessageBoxForm", "OK", AddressOf Connect))
         Assert.False(ConnectionState)
 
         UseLoopbackWifi("Priletor-test")

@@ -107,21 +107,33 @@ Friend Module TestSupport
         Application.DoEvents()
     End Sub
 
-    ''' <summary>Runs action, closing each message box it opens; returns their captions.</summary>
-    Function DismissMessages(ByVal action As Action) As List(Of String)
+    ''' <summary>
+    ''' Runs action, pressing the button named buttonText in each dialog of the type named typeName
+    ''' that it opens (closing it where there is no such button); returns the dialogs' captions.
+    ''' </summary>
+    Function AnswerDialogs(ByVal typeName As String, ByVal buttonText As String, ByVal action As Action) As List(Of String)
         Dim captions As New List(Of String)
         Dim timer As New Windows.Forms.Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub()
                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                                       If f.GetType().Name = "MessageBoxForm" Then
-                                           captions.Add(f.Text)
-                                           f.Close()
-                                       End If
+                                       If f.GetType().Name <> typeName Then Continue For
+                                       captions.Add(f.Text)
+                                       Dim button As Button = FindButton(f, buttonText)
+                                       If button Is Nothing Then f.Close() Else button.PerformClick()
                                    Next
                                End Sub
         timer.Start()
         action()
         timer.Stop()
         Return captions
+    End Function
+
+    Private Function FindButton(ByVal parent As Control, ByVal text As String) As Button
+        For Each c As Control In parent.Controls
+            If TypeOf c Is Button AndAlso c.Text = text Then Return CType(c, Button)
+            Dim inner As Button = FindButton(c, text)
+            If inner IsNot Nothing Then Return inner
+        Next
+        Return Nothing
     End Function
 End Module
