@@ -54,6 +54,7 @@ Module Device
         Dim accept As New Thread(Sub()
                                      While True
                                          Dim client As TcpClient = listener.AcceptTcpClient()
+                                         client.NoDelay = True
                                          Dim session As New Thread(Sub() handler(client))
                                          session.IsBackground = True
                                          session.Start()
