@@ -7,7 +7,6 @@ Public Class FormMain
     Private wasConnected As Boolean = False
     Private chartGroup As String = Nothing
     Private streaming As Boolean = True
-    Private parameterGroup As String = Nothing
 
     Private Sub FormMain_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         aboutTitle = "Priletor " & guiversion.major & "." & guiversion.minor & If(guiversion.beta, " beta", "")
@@ -332,7 +331,6 @@ Public Class FormMain
     ''' Lists the group's parameters with their last values.
     ''' </summary>
     Private Sub Configuration1_SelectedGroupChanged(ByVal group As String) Handles Configuration1.SelectedGroupChanged
-        parameterGroup = group
         Configuration1.LVParameters.Items.Clear()
         For Each key As String In parameterSets(group)
             Configuration1.LVParameters.Items.Add(key).SubItems.Add(ParseParameterValue(key, parameterArray(key).value))

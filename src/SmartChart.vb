@@ -203,6 +203,13 @@ Public Class ChartPlot
         Return New Rectangle(0, half, Width - 1, Height - half - 1)
     End Function
 
+    ''' <summary>
+    ''' Where the legend entry of the row-th named trace is drawn and clicked.
+    ''' </summary>
+    Private Function LegendRect(ByVal row As Integer) As Rectangle
+        Return New Rectangle(4, 4 + row * LEGEND_ROW, LEGEND_WIDTH, LEGEND_ROW)
+    End Function
+
     Private Sub ChartPlot_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles Me.Paint
         Dim g As Graphics = e.Graphics
         Using grid As New Pen(Color.FromArgb(60, 60, 60))
@@ -236,7 +243,7 @@ Public Class ChartPlot
         Dim row As Integer = 0
         For i As Integer = 0 To SLOTS - 1
             If String.IsNullOrEmpty(names(i)) Then Continue For
-            Dim r As New Rectangle(4, 4 + row * LEGEND_ROW, LEGEND_WIDTH, LEGEND_ROW)
+            Dim r As Rectangle = LegendRect(row)
             Using b As New SolidBrush(If(shown(i), colours(i), Color.Gray))
                 g.DrawString(names(i), Font, b, r.Location)
             End Using
@@ -249,7 +256,7 @@ Public Class ChartPlot
         Dim row As Integer = 0
         For i As Integer = 0 To SLOTS - 1
             If String.IsNullOrEmpty(names(i)) Then Continue For
-            If New Rectangle(4, 4 + row * LEGEND_ROW, LEGEND_WIDTH, LEGEND_ROW).Contains(e.Location) Then
+            If LegendRect(row).Contains(e.Location) Then
                 RaiseEvent TraceClicked(i)
                 Exit Sub
             End If
