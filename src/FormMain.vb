@@ -266,7 +266,7 @@ Public Class FormMain
 
     ''' <summary>
     ''' Puts each trace of the group in its slot (chartSetMap) with its scale, offset and Show state;
-    ''' the other slots are hidden. Longer arrays are read only as far as the names go.
+    ''' the other slots are hidden.
     ''' </summary>
     Private Sub Charting1_SelectedGroupChanged(ByVal group As String) Handles Charting1.SelectedGroupChanged
         ClearChart()

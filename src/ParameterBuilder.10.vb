@@ -86,39 +86,33 @@ Partial Module ParameterBuilder
         chartSetParameters.Add("Compass", New String() {"Compass X", "Compass Y", "Compass Z", "Compass Magnitude"})
         chartSetScales.Add("Compass", New Double() {0.2, 0.2, 0.2, 0.5})
         chartSetOffsets.Add("Compass", New Double() {0, 0, 0, 0})
-        ' The map lists entries 0 to 4 while the other Compass arrays hold four signals.
-        chartSetMap.Add("Compass", New Integer() {0, 1, 2, 3, 4})
+        chartSetMap.Add("Compass", New Integer() {0, 1, 2, 3})
         chartSetAutoOffsets.Add("Compass", New Boolean() {False, False, False, False})
         chartSetEnable.Add("Compass", New Boolean() {True, True, True, True})
         chartSetAttribs.Add("Compass", 12)
 
 
         chartSetParameters.Add("General", New String() {"Battery Voltage", "Temperature", "Pressure"})
-        chartSetScales.Add("General", New Double() {2, 10, 5, 50})
-        chartSetOffsets.Add("General", New Double() {-10, -50, -50, -900})
-        chartSetMap.Add("General", New Integer() {0, 1, 2, 3})
-        chartSetAutoOffsets.Add("General", New Boolean() {False, False, False, False})
-        chartSetEnable.Add("General", New Boolean() {True, True, True, True})
+        chartSetScales.Add("General", New Double() {2, 5, 50})
+        chartSetOffsets.Add("General", New Double() {-10, -50, -900})
+        chartSetMap.Add("General", New Integer() {0, 1, 2})
+        chartSetAutoOffsets.Add("General", New Boolean() {False, False, False})
+        chartSetEnable.Add("General", New Boolean() {True, True, True})
         chartSetAttribs.Add("General", 1)
 
         chartSetParameters.Add("Servos", New String() {"Servo Tilt", "Servo Roll", "Servo Shutter", _
                                                        "Camera Tilt", "Camera Roll", "Camera Tilt Cmd"})
         chartSetScales.Add("Servos", New Double() {150, 150, 150, 150, _
-                                                   20, 20, 20, 20, _
-                                                   20})
+                                                   20, 20})
         chartSetOffsets.Add("Servos", New Double() {-1500, -1500, -1500, -1500, _
-                                                    0, 0, 0, 0, _
-                                                    0})
-        ' Map entries 4 and 5 are skipped, so the later servo entries point at channels 6 to 10.
+                                                    0, 0})
+        ' Map entries 4 and 5 are skipped, so the last two servo entries point at channels 6 and 7.
         chartSetMap.Add("Servos", New Integer() {0, 1, 2, 3, _
-                                                 6, 7, 8, 9, _
-                                                 10})
+                                                 6, 7})
         chartSetAutoOffsets.Add("Servos", New Boolean() {False, False, False, False, _
-                                                         False, False, False, False, _
-                                                        False})
+                                                         False, False})
         chartSetEnable.Add("Servos", New Boolean() {True, True, True, True, _
-                                                    True, True, True, True, _
-                                                    True})
+                                                    True, True})
         chartSetAttribs.Add("Servos", 18)
 
         ' The horizontal accuracy signal has its own scale of 1 and offset of -5. The four

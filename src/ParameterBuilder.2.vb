@@ -135,7 +135,7 @@ Partial Module ParameterBuilder
             {"Compass X", "Compass Y", "Compass Z", "Compass Magnitude"})
         chartSetScales.Add("Compass", New Double() {0.2, 0.2, 0.2, 0.5})
         chartSetOffsets.Add("Compass", New Double() {0, 0, 0, 0})
-        chartSetMap.Add("Compass", New Integer() {0, 1, 2, 3, 4})
+        chartSetMap.Add("Compass", New Integer() {0, 1, 2, 3})
         chartSetAutoOffsets.Add("Compass", New Boolean() {False, False, False, False})
         chartSetEnable.Add("Compass", New Boolean() {True, True, True, True})
         chartSetAttribs.Add("Compass", FLASH_DEFAULT_CONTROLLER_CAL)
@@ -153,11 +153,11 @@ Partial Module ParameterBuilder
 
         chartSetParameters.Add("Servos", New String() _
             {"Servo Tilt", "Servo Roll", "Servo Shutter", "Camera Tilt", "Camera Roll", "Camera Tilt Cmd"})
-        chartSetScales.Add("Servos", New Double() {150, 150, 150, 150, 20, 20, 20, 20, 20})
-        chartSetOffsets.Add("Servos", New Double() {-1500, -1500, -1500, -1500, 0, 0, 0, 0, 0})
-        chartSetMap.Add("Servos", New Integer() {0, 1, 2, 3, 6, 7, 8, 9, 10})
-        chartSetAutoOffsets.Add("Servos", New Boolean() {False, False, False, False, False, False, False, False, False})
-        chartSetEnable.Add("Servos", New Boolean() {True, True, True, True, True, True, True, True, True})
+        chartSetScales.Add("Servos", New Double() {150, 150, 150, 150, 20, 20})
+        chartSetOffsets.Add("Servos", New Double() {-1500, -1500, -1500, -1500, 0, 0})
+        chartSetMap.Add("Servos", New Integer() {0, 1, 2, 3, 6, 7})
+        chartSetAutoOffsets.Add("Servos", New Boolean() {False, False, False, False, False, False})
+        chartSetEnable.Add("Servos", New Boolean() {True, True, True, True, True, True})
         chartSetAttribs.Add("Servos", 18)
 
         chartSetParameters.Add("GPS", New String() _

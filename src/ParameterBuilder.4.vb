@@ -121,13 +121,13 @@ Partial Module ParameterBuilder
         '-------------------------------------------------------
         chartSetParameters.Add("Radio", {"RC cmd Mode", "RC cmd Tilt", "RC cmd Pan", "RC cmd Roll Trim", "RC cmd Pan Rate", "RC cmd Tilt Rate"})
         'Note: multiplying factors calculated and set in the data maps in a later code section
-        chartSetScales.Add("Radio", {100, 100, 100, 100, 100, 100, 4, 0})
+        chartSetScales.Add("Radio", {100, 100, 100, 100, 100, 100})
         'Note: offsets calculated and set in the data maps in a later code section
-        chartSetOffsets.Add("Radio", {-1500, -1500, -1500, -1500, -1500, 2, 0})
+        chartSetOffsets.Add("Radio", {-1500, -1500, -1500, -1500, -1500, -1500})
         'does the data map
-        chartSetMap.Add("Radio", {0, 1, 2, 3, 4, 5, 6, 7})
-        chartSetAutoOffsets.Add("Radio", {False, False, False, False, False, False, False, False})
-        chartSetEnable.Add("Radio", {True, True, True, True, True, True, True, False})
+        chartSetMap.Add("Radio", {0, 1, 2, 3, 4, 5})
+        chartSetAutoOffsets.Add("Radio", {False, False, False, False, False, False})
+        chartSetEnable.Add("Radio", {True, True, True, True, True, True})
         ' As in the other Radio groups, the sum 4 + 4 is stored as 8.
         chartSetAttribs.Add("Radio", 4 + 4)
 
@@ -180,13 +180,13 @@ Partial Module ParameterBuilder
         '-------------------------------------------------------
         chartSetParameters.Add("Radio", {"RC cmd Mode", "RC cmd Tilt", "RC cmd Pan", "RC cmd Roll Trim", "RC cmd Pan Rate", "RC cmd Tilt Rate"})
         'Note: multiplying factors calculated and set in the data maps in a later code section
-        chartSetScales.Add("Radio", {100, 100, 100, 100, 100, 100, 100})
+        chartSetScales.Add("Radio", {100, 100, 100, 100, 100, 100})
         'Note: offsets calculated and set in the data maps in a later code section
-        chartSetOffsets.Add("Radio", {-1500, -1500, -1500, -1500, -1500, -1500, -1500})
+        chartSetOffsets.Add("Radio", {-1500, -1500, -1500, -1500, -1500, -1500})
         'does the data map
-        chartSetMap.Add("Radio", {0, 1, 2, 3, 4, 5, 6})
-        chartSetAutoOffsets.Add("Radio", {False, False, False, False, False, False, False})
-        chartSetEnable.Add("Radio", {True, True, True, True, True, True, True})
+        chartSetMap.Add("Radio", {0, 1, 2, 3, 4, 5})
+        chartSetAutoOffsets.Add("Radio", {False, False, False, False, False, False})
+        chartSetEnable.Add("Radio", {True, True, True, True, True, True})
         ' As in comms 6, the sum 4 + 4 is stored as 8.
         chartSetAttribs.Add("Radio", 4 + 4)
 
@@ -240,13 +240,13 @@ Partial Module ParameterBuilder
         '-------------------------------------------------------
         chartSetParameters.Add("Radio", {"RC cmd Mode", "RC cmd Tilt", "RC cmd Pan", "RC cmd Roll Trim", "RC cmd Pan Rate", "RC cmd Tilt Rate"})
         'Note: multiplying factors calculated and set in the data maps in a later code section
-        chartSetScales.Add("Radio", {100, 100, 100, 100, 100, 100, 100})
+        chartSetScales.Add("Radio", {100, 100, 100, 100, 100, 100})
         'Note: offsets calculated and set in the data maps in a later code section
-        chartSetOffsets.Add("Radio", {-1500, -1500, -1500, -1500, -1500, -1500, -1500})
+        chartSetOffsets.Add("Radio", {-1500, -1500, -1500, -1500, -1500, -1500})
         'does the data map
-        chartSetMap.Add("Radio", {0, 1, 2, 3, 4, 5, 6})
-        chartSetAutoOffsets.Add("Radio", {False, False, False, False, False, False, False})
-        chartSetEnable.Add("Radio", {True, True, True, True, True, True, True})
+        chartSetMap.Add("Radio", {0, 1, 2, 3, 4, 5})
+        chartSetAutoOffsets.Add("Radio", {False, False, False, False, False, False})
+        chartSetEnable.Add("Radio", {True, True, True, True, True, True})
         ' As in comms 6, the sum 4 + 4 is stored as 8.
         chartSetAttribs.Add("Radio", 4 + 4)
 

@@ -71,11 +71,11 @@ Partial Module ParameterBuilder
         chartSetAttribs.Add("Body Velocity", 8)
 
         chartSetParameters.Add("GPS", New String() {"Latitude", "Longitude", "GPS Height", "GPS Ground Speed", "GPS Hacc", "GPS Vacc", "GPS Sacc"})
-        chartSetScales.Add("GPS", New Double() {10, 10, 10, 10, 10, 10, 10, 10})
-        chartSetOffsets.Add("GPS", New Double() {0, 0, 0, 0, 0, 0, 0, 0})
-        chartSetMap.Add("GPS", New Integer() {0, 1, 2, 3, 4, 5, 6, 7})
-        chartSetAutoOffsets.Add("GPS", New Boolean() {0, 0, 0, 0, 0, 0, 0, 0})
-        chartSetEnable.Add("GPS", New Boolean() {1, 1, 1, 1, 1, 1, 1, 1})
+        chartSetScales.Add("GPS", New Double() {10, 10, 10, 10, 10, 10, 10})
+        chartSetOffsets.Add("GPS", New Double() {0, 0, 0, 0, 0, 0, 0})
+        chartSetMap.Add("GPS", New Integer() {0, 1, 2, 3, 4, 5, 6})
+        chartSetAutoOffsets.Add("GPS", New Boolean() {0, 0, 0, 0, 0, 0, 0})
+        chartSetEnable.Add("GPS", New Boolean() {1, 1, 1, 1, 1, 1, 1})
         chartSetAttribs.Add("GPS", 4)
 
         chartSetParameters.Add("General", New String() {"Battery Voltage", "Temperature", "Pressure"})
@@ -123,12 +123,12 @@ Partial Module ParameterBuilder
         chartSetAttribs.Add("General", 1)
 
         chartSetParameters.Add("Radio", New String() {"RC cmd Mode", "RC cmd Tilt", "RC cmd Pan", "RC cmd Roll Trim", "RC cmd Pan Rate", "RC cmd Tilt Rate"})
-        chartSetScales.Add("Radio", New Double() {100, 100, 100, 100, 100, 100, 100})
+        chartSetScales.Add("Radio", New Double() {100, 100, 100, 100, 100, 100})
         ' Every radio channel uses the same offset of -1500 and the same scale of 100.
-        chartSetOffsets.Add("Radio", New Double() {-1500, -1500, -1500, -1500, -1500, -1500, -1500})
-        chartSetMap.Add("Radio", New Integer() {0, 1, 2, 3, 4, 5, 6})
-        chartSetAutoOffsets.Add("Radio", New Boolean() {0, 0, 0, 0, 0, 0, 0})
-        chartSetEnable.Add("Radio", New Boolean() {1, 1, 1, 1, 1, 1, 1})
+        chartSetOffsets.Add("Radio", New Double() {-1500, -1500, -1500, -1500, -1500, -1500})
+        chartSetMap.Add("Radio", New Integer() {0, 1, 2, 3, 4, 5})
+        chartSetAutoOffsets.Add("Radio", New Boolean() {0, 0, 0, 0, 0, 0})
+        chartSetEnable.Add("Radio", New Boolean() {1, 1, 1, 1, 1, 1})
         chartSetAttribs.Add("Radio", 8)
 
     End Sub

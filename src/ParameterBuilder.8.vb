@@ -70,7 +70,7 @@ Partial Module ParameterBuilder
         chartSetParameters.Add("Compass", {"Compass X", "Compass Y", "Compass Z", "Compass Magnitude"})
         chartSetScales.Add("Compass", {0.2, 0.2, 0.2, 0.5})
         chartSetOffsets.Add("Compass", {0, 0, 0, 0})
-        chartSetMap.Add("Compass", {0, 1, 2, 3, 4})
+        chartSetMap.Add("Compass", {0, 1, 2, 3})
         chartSetAutoOffsets.Add("Compass", {False, False, False, False})
         chartSetEnable.Add("Compass", {True, True, True, True})
         chartSetAttribs.Add("Compass", 12)
@@ -86,11 +86,11 @@ Partial Module ParameterBuilder
         chartSetAttribs.Add("General", 1)
 
         chartSetParameters.Add("Servos", {"Servo Tilt", "Servo Roll", "Servo Shutter", "Camera Tilt", "Camera Roll", "Camera Tilt Cmd"})
-        chartSetScales.Add("Servos", {150, 150, 150, 150, 20, 20, 20, 20, 20})
-        chartSetOffsets.Add("Servos", {-1500, -1500, -1500, -1500, 0, 0, 0, 0, 0})
-        chartSetMap.Add("Servos", {0, 1, 2, 3, 6, 7, 8, 9, 10})
-        chartSetAutoOffsets.Add("Servos", {False, False, False, False, False, False, False, False, False})
-        chartSetEnable.Add("Servos", {True, True, True, True, True, True, True, True, True})
+        chartSetScales.Add("Servos", {150, 150, 150, 150, 20, 20})
+        chartSetOffsets.Add("Servos", {-1500, -1500, -1500, -1500, 0, 0})
+        chartSetMap.Add("Servos", {0, 1, 2, 3, 6, 7})
+        chartSetAutoOffsets.Add("Servos", {False, False, False, False, False, False})
+        chartSetEnable.Add("Servos", {True, True, True, True, True, True})
         ' Evaluates to 18, the same attribute value that the HW5 attitude group uses.
         chartSetAttribs.Add("Servos", 9 + 9)
 

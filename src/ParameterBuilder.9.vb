@@ -157,7 +157,7 @@ Partial Module ParameterBuilder
                           "Compass Magnitude"})
         chartSetScales.Add("Compass", New Double() {0.2, 0.2, 0.2, 0.5})
         chartSetOffsets.Add("Compass", New Double() {0.0, 0.0, 0.0, 0.0})
-        chartSetMap.Add("Compass", New Integer() {0, 1, 2, 3, 4})
+        chartSetMap.Add("Compass", New Integer() {0, 1, 2, 3})
         chartSetAutoOffsets.Add(
                                 "Compass",
                                 New Boolean() {False, False, False, False})
@@ -195,16 +195,16 @@ Partial Module ParameterBuilder
                                               "Camera Tilt", _
                                               "Camera Roll", _
                                               "Camera Tilt Cmd"})
-        chartSetScales.Add("Servos", New Double() {150, 150, 150, 150, 20, 20, 20, 20, 20})
-        chartSetOffsets.Add("Servos", New Double() {-1500, -1500, -1500, -1500, 0, 0, 0, 0, 0})
+        chartSetScales.Add("Servos", New Double() {150, 150, 150, 150, 20, 20})
+        chartSetOffsets.Add("Servos", New Double() {-1500, -1500, -1500, -1500, 0, 0})
         chartSetMap.Add("Servos", New Integer() {0, 1, 2, 3, _
-                                                 6, 7, 8, 9, 10})
+                                                 6, 7})
         chartSetAutoOffsets.Add(
                                 "Servos",
-                                New Boolean() {False, False, False, False, False, False, False, False, False})
+                                New Boolean() {False, False, False, False, False, False})
         chartSetEnable.Add(
                         "Servos",
-                        New Boolean() {True, True, True, True, True, True, True, True, True})
+                        New Boolean() {True, True, True, True, True, True})
         chartSetAttribs.Add("Servos", 18)
 
         'GPS 

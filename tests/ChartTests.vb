@@ -85,4 +85,22 @@ Public Class ChartTests
         Assert.True(form.Charting1.SmartChart1.ChartScale1.Split)
         form.Close()
     End Sub
+
+    <Fact>
+    Public Sub EveryChartSetHasOneEntryPerTraceInEachTable()
+        For Each revision In {(2, 0), (2, 3), (2, 4), (2, 5), (2, 6), (2, 8), (2, 10), (2, 11),
+                              (5, 0), (5, 3), (5, 5), (5, 6), (5, 7), (5, 8), (5, 99), (7, 1), (0, 0)}
+            DefineChartSets(revision.Item1, revision.Item2)
+            For Each group In chartSetParameters.Keys
+                Dim count As Integer = chartSetParameters(group).Length
+                Assert.Equal({count, count, count, count, count}, {chartSetScales(group).Length, chartSetOffsets(group).Length,
+                             chartSetMap(group).Length, chartSetEnable(group).Length, chartSetAutoOffsets(group).Length})
+            Next
+        Next
+        DefineChartSets(2, 0)
+        Assert.Equal({2.0, 5.0, 50.0}, chartSetScales("General"))
+        Assert.Equal({-10.0, -50.0, -900.0}, chartSetOffsets("General"))
+        DefineChartSets(5, 99)
+        Assert.All(chartSetOffsets("Radio"), Sub(offset) Assert.Equal(-1500.0, offset))
+    End Sub
 End Class
