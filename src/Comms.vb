@@ -118,7 +118,7 @@ Module Comms
     Public Sub SendConfigurationPacket(ByVal packet() As Byte)
         If BackgroundWorker1.IsBusy Then
             BackgroundWorker1.CancelAsync()
-            While BackgroundWorker1.CancellationPending
+            While BackgroundWorker1.IsBusy
                 Application.DoEvents()
             End While
             ' A non-null packetWF121 makes Connect take the configuration path on port 4321
@@ -199,18 +199,22 @@ Module Comms
                         BackgroundWorker1.CancelAsync()
                     End If
                     ConnectionState = False
+                    packetWF121 = Nothing
                     MsgBox(ex.ToString, MsgBoxStyle.OkOnly, "Error")
                     ConnectionCleanup()
                 End Try
 
             Case 1          'bluetooth
+                Dim client As BluetoothClient = Nothing
                 Try
-                    Dim client As New BluetoothClient
+                    client = New BluetoothClient
                     If btAddr Is Nothing Then
+                        client.Close()
                         MsgBox("No device selected", MsgBoxStyle.OkOnly, "Warning")
                         Exit Sub
                     End If
                     If Not connStream Is Nothing Then
+                        client.Close()
                         MsgBox("Already Connected!", MsgBoxStyle.OkOnly, "Warning")
                         ConnectionState = True
                         Exit Sub
@@ -228,6 +232,7 @@ Module Comms
                         BackgroundWorker1.CancelAsync()
                     End If
                     ConnectionState = False
+                    If Not client Is Nothing Then client.Close()
                     MsgBox(ex.ToString, MsgBoxStyle.OkOnly, "Error")
                     ConnectionCleanup()
                 End Try
@@ -278,7 +283,7 @@ Module Comms
 
     ''' <summary>
     ''' Fields are cleared before Close, so the connection reads as gone even if Close throws. The
-    ''' TcpClient is closed only when a Wi-Fi stream existed.
+    ''' TcpClient is closed also when its connect failed before a Wi-Fi stream existed.
     ''' </summary>
     Public Sub ConnectionCleanup()
         Debug.Print("ConnectionCleanup")
@@ -289,11 +294,11 @@ Module Comms
                 tcpwifi.Close()
             Catch ex As Exception
             End Try
-            Try
-                client.Close()
-            Catch ex As Exception
-            End Try
         End If
+        Try
+            client.Close()
+        Catch ex As Exception
+        End Try
         Dim stream As IO.Stream = connStream
         connStream = Nothing
         If Not stream Is Nothing Then
@@ -463,8 +468,9 @@ Module Comms
 
         Dim stream As IO.Stream = e.Argument
 
-        ' The loop ends only through cancellation. Read timeouts and errors are swallowed, so the
-        ' cancel flag is checked again at least every ReadTimeout (10 s).
+        ' The loop ends through cancellation, or when the device closes the connection (a read of
+        ' -1). Read timeouts and errors are swallowed, so the cancel flag is checked again at least
+        ' every ReadTimeout (10 s).
         While True
 
             If BackgroundWorker1.CancellationPending Then
@@ -479,6 +485,8 @@ Module Comms
                     If bytein <> -1 Then
                         Dim rxbyte As Byte = bytein
                         ServiceRx(rxbyte)
+                    Else
+                        Exit Sub
                     End If
                 End If
             Catch ex As Exception

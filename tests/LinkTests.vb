@@ -28,7 +28,7 @@ Public Class LinkTests
     End Sub
 
     <Fact>
-    Public Sub BluetoothLinkPutsTheDeviceTextInTheTerminalAndShowsTheLink()
+    Public Sub BluetoothLinkPutsTheDeviceTextInTheTerminalAndShowsTheLinkUntilTheDeviceCloses()
         Dim form As FormMain = OpenMain()
         Using peer As New Peer
             ConnectBluetooth(peer)
@@ -37,9 +37,8 @@ Public Class LinkTests
             Assert.True(Pump(Function() form.Terminal1.DisplayText.Contains("hello")))
             Assert.Equal("Bluetooth", form.LinkIndicator.InfoText)
             Assert.Equal(colours.green, form.LinkIndicator.InfoTextBackgroundColour)
-            EndLink(peer)
         End Using
-        Assert.False(ConnectionState)
+        Assert.True(Pump(Function() Not ConnectionState And Not BackgroundWorker1.IsBusy))
         Assert.True(Pump(Function() form.LinkIndicator.InfoTextBackgroundColour = colours.grey))
         form.Close()
     End Sub
@@ -121,17 +120,7 @@ Public Class LinkTests
         Using session As New Peer(8080), configuration As New Peer(4321)
             Connect()
             Dim unused = session.Stream
-            ' the session's peer keeps talking, so the reading thread sees the cancellation
-            Dim talk As New Thread(Sub()
-                                       Try
-                                           For i As Integer = 1 To 50
-                                               session.Send(32)
-                                               Thread.Sleep(20)
-                                           Next
-                                       Catch ex As Exception
-                                       End Try
-                                   End Sub)
-            talk.Start()
+            Dim talk As Thread = KeepTalking(session)
             SendConfigurationPacket(New Byte() {1, 2, 3, 4})
             Assert.Equal(New Byte() {1, 2, 3, 4}, configuration.Receive(4))
             talk.Join()
@@ -139,4 +128,34 @@ Public Class LinkTests
         End Using
         Assert.False(ConnectionState)
     End Sub
+
+    <Fact>
+    Public Sub AFailedConfigurationPacketLeavesConnectOpeningASession()
+        UseLoopbackWifi("Priletor-test")
+        Using session As New Peer(8080)
+            Connect()
+            Dim unused = session.Stream
+            Dim talk As Thread = KeepTalking(session)
+            Assert.Equal({"Error"}, AnswerDialogs("MessageBoxForm", "OK", Sub() SendConfigurationPacket(New Byte() {1})))
+            talk.Join()
+            Assert.Empty(AnswerDialogs("MessageBoxForm", "OK", AddressOf Connect))
+            Assert.True(ConnectionState)
+            EndLink(session)
+        End Using
+    End Sub
+
+    ''' <summary>The session's peer keeps talking for a second, so the reading thread sees a cancellation.</summary>
+    Private Shared Function KeepTalking(ByVal session As Peer) As Thread
+        Dim talk As New Thread(Sub()
+                                   Try
+                                       For i As Integer = 1 To 50
+                                           session.Send(32)
+                                           Thread.Sleep(20)
+                                       Next
+                                   Catch ex As Exception
+                                   End Try
+                               End Sub)
+        talk.Start()
+        Return talk
+    End Function
 End Class

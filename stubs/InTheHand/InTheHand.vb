@@ -80,6 +80,10 @@ Namespace InTheHand.Net.Sockets
         Public Function GetStream() As System.Net.Sockets.NetworkStream
             Return tcp.GetStream()
         End Function
+
+        Public Sub Close()
+            tcp.Close()
+        End Sub
     End Class
 End Namespace
 
