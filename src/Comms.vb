@@ -609,9 +609,13 @@ Module Comms
                 End If
             Case 2
                 If os <= msg.Length - 2 Then
-                    ' The Int16 shift makes every 2-byte field signed, whatever su says: FF FE
-                    ' gives -2.
-                    Return CDec((Convert.ToInt16(msg(os)) << 8) Or msg(os + 1)) / scale
+                    ' With su set the two bytes form a signed Int16 (FF FE gives -2); otherwise an
+                    ' unsigned UInt16 (FF FE gives 65534).
+                    If su = True Then
+                        Return CDec((Convert.ToInt16(msg(os)) << 8) Or msg(os + 1)) / scale
+                    Else
+                        Return CDec((Convert.ToUInt16(msg(os)) << 8) Or msg(os + 1)) / scale
+                    End If
                 Else
                     Return 0
                 End If
@@ -663,7 +667,11 @@ Module Comms
                 End If
             Case 2
                 If os <= msg.Length - 2 Then
-                    value = CDec((Convert.ToInt16(msg(os)) << 8) Or msg(os + 1)) / scale
+                    If su = True Then
+                        value = CDec((Convert.ToInt16(msg(os)) << 8) Or msg(os + 1)) / scale
+                    Else
+                        value = CDec((Convert.ToUInt16(msg(os)) << 8) Or msg(os + 1)) / scale
+                    End If
                 Else
                     value = 0d
                 End If
@@ -725,7 +733,11 @@ Module Comms
                 End If
             Case 2
                 If os <= msg.Length - 2 Then
-                    value = CDec((Convert.ToInt16(msg(os)) << 8) Or msg(os + 1)) / scale
+                    If su = True Then
+                        value = CDec((Convert.ToInt16(msg(os)) << 8) Or msg(os + 1)) / scale
+                    Else
+                        value = CDec((Convert.ToUInt16(msg(os)) << 8) Or msg(os + 1)) / scale
+                    End If
                 Else
                     value = 0d
                 End If
