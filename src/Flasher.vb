@@ -172,7 +172,7 @@ Module Flasher
         pktok = ReceivePacket(buffer)
         retState = buffer(0)
         SendAck()
-        Return True
+        Return pktok
     End Function
     Public Sub SendAck()
         Dim ack(0) As Byte

@@ -13,7 +13,8 @@ Public Class FlasherTests
 
     ''' <summary>
     ''' Plays the device's boot loader; failure "nak" refuses the download, "silent" leaves the data
-    ''' unanswered and "status" reports a flash failure. Returns the download command and the image.
+    ''' unanswered, "status" reports a flash failure and "checksum" sends a status reply with a bad
+    ''' checksum. Returns the download command and the image.
     ''' </summary>
     Private Shared Function BootLoader(ByVal peer As Peer, ByVal failure As String) As Task(Of Byte()())
         Return Task.Run(Function()
@@ -30,9 +31,9 @@ Public Class FlasherTests
                                 peer.Send(COMMAND_ACK)
                                 Assert.Equal(New Byte() {&H23}, ReadPacket(peer))
                                 Dim status As Byte = If(failure = "status", COMMAND_RET_FLASH_FAIL, COMMAND_RET_SUCCESS)
-                                peer.Send(COMMAND_ACK, 3, status, status)
+                                peer.Send(COMMAND_ACK, 3, CByte(If(failure = "checksum", status + 1, status)), status)
                                 Assert.Equal(COMMAND_ACK, peer.Receive(1)(0))
-                                If failure = "status" Then Exit While
+                                If failure = "status" Or failure = "checksum" Then Exit While
                             End While
                             Return {download, image.ToArray()}
                         End Function)
@@ -58,7 +59,7 @@ Public Class FlasherTests
     Public Sub UpdateStopsWithTheStepOnNakBadStatusOrTimeout()
         Dim form As FormMain = OpenMain()
         Dim image(99) As Byte
-        For Each failure In {"nak", "status", "silent"}
+        For Each failure In {"nak", "status", "silent", "checksum"}
             Using peer As New Peer
                 ConnectBluetooth(peer)
                 Dim device As Task(Of Byte()()) = BootLoader(peer, failure)
@@ -69,6 +70,7 @@ Public Class FlasherTests
                     Case "nak" : Assert.Equal("Download: no acknowledge", message)
                     Case "status" : Assert.Equal("Send data at byte 0: status 68", message)
                     Case "silent" : Assert.Equal("Send data at byte 0: no acknowledge", message)
+                    Case "checksum" : Assert.Equal("Status at byte 0: no answer", message)
                 End Select
                 EndLink(peer)
             End Using
