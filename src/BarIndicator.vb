@@ -144,6 +144,7 @@ Public Class BarIndicator
         End Get
         Set(ByVal Value As Color)
             brushScaleBackground.Color = Value
+            Invalidate()
         End Set
     End Property
 
