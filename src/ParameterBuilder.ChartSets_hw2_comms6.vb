@@ -1,9 +1,5 @@
 Partial Module ParameterBuilder
 
-    Public Const FLASH_READ_CONTROLLER_FACTORYCAL = &HA
-    Public Const FLASH_WRITE_CONTROLLER_FACTORYCAL = &HB
-    Public Const FLASH_DEFAULT_CONTROLLER_CAL = &HC
-
     ''' <summary>
     ''' Registers every chart group by name in seven separate collections. The same name must be
     ''' used in all of them. Position i of a group's scale, offset, auto-offset and enable arrays

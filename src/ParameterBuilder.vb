@@ -35,6 +35,9 @@ Partial Module ParameterBuilder
     Public Const FLASH_RESET_DONGLE = 6
     Public Const FLASH_READ_CONTROLLER_CAL = 8
     Public Const FLASH_WRITE_CONTROLLER_CAL = 9
+    Public Const FLASH_READ_CONTROLLER_FACTORYCAL = &HA
+    Public Const FLASH_WRITE_CONTROLLER_FACTORYCAL = &HB
+    Public Const FLASH_DEFAULT_CONTROLLER_CAL = &HC
     Public Const FLASH_READ_PUCK_CAL = 13
     Public Const FLASH_WRITE_PUCK_CAL = 14
     Public Const FLASH_DEFAULT_PUCK_CAL = 15
