@@ -74,7 +74,7 @@ Partial Module ParameterBuilder
         chartSetMap.Add("General", {0, 1, 2})
         chartSetAutoOffsets.Add("General", {False, False, False})
         chartSetEnable.Add("General", {True, True, True})
-        chartSetAttribs.Add("General", 1)
+        chartSetAttribs.Add("General", ATTRIB_STATUS)
 
         chartSetParameters.Add("Servos", {"Servo Tilt", "Servo Roll", "Servo Shutter", "Camera Tilt", "Camera Roll", "Camera Tilt Cmd"})
         chartSetScales.Add("Servos", {150, 150, 150, 150, 20, 20})
@@ -115,7 +115,7 @@ Partial Module ParameterBuilder
         chartSetMap.Add("General", {0, 1, 2})
         chartSetAutoOffsets.Add("General", {False, False, False})
         chartSetEnable.Add("General", {True, True, True})
-        chartSetAttribs.Add("General", 1)
+        chartSetAttribs.Add("General", ATTRIB_STATUS)
     End Sub
 
     Private Sub Timer1Tick(sender As Object, e As EventArgs)

@@ -138,7 +138,7 @@ Partial Module ParameterBuilder
         chartSetMap.Add("Compass", New Integer() {0, 1, 2, 3})
         chartSetAutoOffsets.Add("Compass", New Boolean() {False, False, False, False})
         chartSetEnable.Add("Compass", New Boolean() {True, True, True, True})
-        chartSetAttribs.Add("Compass", FLASH_DEFAULT_CONTROLLER_CAL)
+        chartSetAttribs.Add("Compass", 12)
 
         chartSetParameters.Add("General", New String() _
             {"Battery Voltage", "Temperature", "Pressure"})
@@ -149,7 +149,7 @@ Partial Module ParameterBuilder
         chartSetMap.Add("General", New Integer() {0, 1, 2})
         chartSetAutoOffsets.Add("General", New Boolean() {False, False, False})
         chartSetEnable.Add("General", New Boolean() {True, True, True})
-        chartSetAttribs.Add("General", 1)
+        chartSetAttribs.Add("General", ATTRIB_STATUS)
 
         chartSetParameters.Add("Servos", New String() _
             {"Servo Tilt", "Servo Roll", "Servo Shutter", "Camera Tilt", "Camera Roll", "Camera Tilt Cmd"})

@@ -8,8 +8,8 @@ Partial Module ParameterBuilder
 
     ''' <summary>
     ''' Registers the chart sets for hardware 2 with comms 3. Each set name is used as the key in
-    ''' all six collections, so a set added to one collection must be added to every other under the
-    ''' same spelling.
+    ''' all seven collections, so a set added to one collection must be added to every other under
+    ''' the same spelling.
     ''' </summary>
     Public Sub DefineChartSets_hw2_comms3()
 
@@ -98,7 +98,7 @@ Partial Module ParameterBuilder
         chartSetMap.Add("General", New Integer() {0, 1, 2})
         chartSetAutoOffsets.Add("General", New Boolean() {False, False, False})
         chartSetEnable.Add("General", New Boolean() {True, True, True})
-        chartSetAttribs.Add("General", 1)
+        chartSetAttribs.Add("General", ATTRIB_STATUS)
 
         chartSetParameters.Add("Servos", New String() {"Servo Tilt", "Servo Roll", "Servo Shutter", _
                                                        "Camera Tilt", "Camera Roll", "Camera Tilt Cmd"})
@@ -187,7 +187,7 @@ Partial Module ParameterBuilder
         chartSetAutoOffsets.Add("General", New Boolean() {False, False, False, False})
         ' Charge Used starts hidden while the other three general signals are shown.
         chartSetEnable.Add("General", New Boolean() {True, False, True, True})
-        chartSetAttribs.Add("General", 1)
+        chartSetAttribs.Add("General", ATTRIB_STATUS)
 
         ' These radio channels differ from the hardware 2 set, so Radio keeps id 8 but maps six
         ' entries, 0 to 5.

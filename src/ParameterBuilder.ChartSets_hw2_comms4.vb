@@ -183,7 +183,7 @@ Partial Module ParameterBuilder
         chartSetEnable.Add(
             "General",
             New Boolean() {True, True, True})
-        chartSetAttribs.Add("General", 1)
+        chartSetAttribs.Add("General", ATTRIB_STATUS)
 
 
         'Servos

@@ -48,8 +48,7 @@ Partial Module ParameterBuilder
         chartSetMap.Add("Motors", {0, 1, 2, 3, 4, 5, 6, 7, 8, 9, 10})
         chartSetAutoOffsets.Add("Motors", {False, False, False, False, False, False, False, False, False, False, False})
         chartSetEnable.Add("Motors", {True, True, True, True, True, True, True, True, False, False, False})
-        ' Evaluates to 9, the same attribute value that the HW5 motor group uses.
-        chartSetAttribs.Add("Motors", 8 + 1)
+        chartSetAttribs.Add("Motors", 9)
 
         chartSetParameters.Add("Gyros", {"Roll Rate", "Pitch Rate", "Yaw Rate"})
         chartSetScales.Add("Gyros", {10, 10, 10})
@@ -83,7 +82,7 @@ Partial Module ParameterBuilder
         chartSetMap.Add("General", {0, 1, 2})
         chartSetAutoOffsets.Add("General", {False, False, False})
         chartSetEnable.Add("General", {True, True, True})
-        chartSetAttribs.Add("General", 1)
+        chartSetAttribs.Add("General", ATTRIB_STATUS)
 
         chartSetParameters.Add("Servos", {"Servo Tilt", "Servo Roll", "Servo Shutter", "Camera Tilt", "Camera Roll", "Camera Tilt Cmd"})
         chartSetScales.Add("Servos", {150, 150, 150, 150, 20, 20})
@@ -91,8 +90,7 @@ Partial Module ParameterBuilder
         chartSetMap.Add("Servos", {0, 1, 2, 3, 6, 7})
         chartSetAutoOffsets.Add("Servos", {False, False, False, False, False, False})
         chartSetEnable.Add("Servos", {True, True, True, True, True, True})
-        ' Evaluates to 18, the same attribute value that the HW5 attitude group uses.
-        chartSetAttribs.Add("Servos", 9 + 9)
+        chartSetAttribs.Add("Servos", 18)
 
         chartSetParameters.Add("GPS", {"Latitude", "Longitude", "GPS Height", "GPS Ground Speed", "GPS Hacc"})
         chartSetScales.Add("GPS", {10, 10, 10, 10, 1})
@@ -112,8 +110,7 @@ Partial Module ParameterBuilder
         chartSetMap.Add("Radio", {0, 1, 2, 3, 4, 5, 6, 7, 8, 9})
         chartSetAutoOffsets.Add("Radio", {False, False, False, False, False, False, False, False, False, False})
         chartSetEnable.Add("Radio", {True, True, True, True, True, True, True, True, True, True})
-        ' Evaluates to 8. The HW5 radio group uses the same value.
-        chartSetAttribs.Add("Radio", 9 - 1)
+        chartSetAttribs.Add("Radio", 8)
 
     End Sub
 #End Region
@@ -150,7 +147,7 @@ Partial Module ParameterBuilder
         chartSetAutoOffsets.Add("General", {False, False, False, False})
         ' Charge Used is defined with its own scale and offset but starts hidden.
         chartSetEnable.Add("General", {True, False, True, True})
-        chartSetAttribs.Add("General", 1)
+        chartSetAttribs.Add("General", ATTRIB_STATUS)
 
         chartSetParameters.Add("Radio", {"RC cmd Mode", "RC cmd Tilt", "RC cmd Pan", "RC cmd Roll Trim", "RC cmd Pan Rate", "RC cmd Tilt Rate"})
         chartSetScales.Add("Radio", {100, 100, 100, 100, 100, 100})
@@ -158,7 +155,7 @@ Partial Module ParameterBuilder
         chartSetMap.Add("Radio", {0, 1, 2, 3, 4, 5})
         chartSetAutoOffsets.Add("Radio", {False, False, False, False, False, False})
         chartSetEnable.Add("Radio", {True, True, True, True, True, True})
-        chartSetAttribs.Add("Radio", 9 - 1)
+        chartSetAttribs.Add("Radio", 8)
 
     End Sub
 #End Region

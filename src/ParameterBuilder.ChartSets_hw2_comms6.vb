@@ -75,7 +75,7 @@ Partial Module ParameterBuilder
         chartSetMap.Add("General", New Integer() {0, 1, 2})
         chartSetAutoOffsets.Add("General", New Boolean() {False, False, False})
         chartSetEnable.Add("General", New Boolean() {True, True, True})
-        chartSetAttribs.Add("General", 1)
+        chartSetAttribs.Add("General", ATTRIB_STATUS)
         chartSetParameters.Add("Servos", New String() {"Servo Tilt", "Servo Roll", "Servo Shutter", "Camera Tilt", "Camera Roll", "Camera Tilt Cmd"})
         chartSetScales.Add("Servos", New Double() {150, 150, 150, 150, 20, 20})
         chartSetOffsets.Add("Servos", New Double() {-1500, -1500, -1500, -1500, 0, 0})

@@ -22,9 +22,7 @@ Partial Module ParameterBuilder
         ' Auto offset is off for every trace of every group in all four of these versions.
         chartSetAutoOffsets.Add("Attitude", {False, False, False})
         chartSetEnable.Add("Attitude", {True, True, True})
-        ' The attribute value is a sum of flag bits: 0 + 16 + 4 + 2 gives 22. Each term is a
-        ' distinct power of two, so no bit is counted twice.
-        chartSetAttribs.Add("Attitude", 0 + 16 + 4 + 2)
+        chartSetAttribs.Add("Attitude", 22)
 
 
         'Motor parameters 
@@ -36,8 +34,7 @@ Partial Module ParameterBuilder
         chartSetMap.Add("Motors", {0, 1, 2})
         chartSetAutoOffsets.Add("Motors", {False, False, False})
         chartSetEnable.Add("Motors", {True, True, True})
-        ' 1 + 8 gives 9, which sets two separate flag bits.
-        chartSetAttribs.Add("Motors", 1 + 8)
+        chartSetAttribs.Add("Motors", 9)
 
 
         'General parameters 
@@ -53,7 +50,7 @@ Partial Module ParameterBuilder
         ' Charge Used is the only general trace that is added switched off. The other three start
         ' enabled.
         chartSetEnable.Add("General", {True, False, True, True})
-        chartSetAttribs.Add("General", 1)
+        chartSetAttribs.Add("General", ATTRIB_STATUS)
         'will fake it and put these extracted parameters in the Status sets
 
 
@@ -70,8 +67,7 @@ Partial Module ParameterBuilder
         ' traces share one footing on the chart.
         chartSetAutoOffsets.Add("Radio", {False, False, False, False, False, False})
         chartSetEnable.Add("Radio", {True, True, True, True, True, True})
-        ' 4 + 4 adds to 8, so the stored value equals the single 8 bit rather than the 4 bit.
-        chartSetAttribs.Add("Radio", 4 + 4)
+        chartSetAttribs.Add("Radio", 8)
 
     End Sub
 
@@ -89,7 +85,7 @@ Partial Module ParameterBuilder
         chartSetMap.Add("Attitude", {0, 1, 2})
         chartSetAutoOffsets.Add("Attitude", {False, False, False})
         chartSetEnable.Add("Attitude", {True, True, True})
-        chartSetAttribs.Add("Attitude", 0 + 16 + 4 + 2)
+        chartSetAttribs.Add("Attitude", 22)
 
 
         'Motor parameters 
@@ -101,7 +97,7 @@ Partial Module ParameterBuilder
         chartSetMap.Add("Motors", {0, 1, 2})
         chartSetAutoOffsets.Add("Motors", {False, False, False})
         chartSetEnable.Add("Motors", {True, True, True})
-        chartSetAttribs.Add("Motors", 1 + 8)
+        chartSetAttribs.Add("Motors", 9)
 
 
         'General parameters 
@@ -113,7 +109,7 @@ Partial Module ParameterBuilder
         chartSetMap.Add("General", {0, 1, 2, 3})
         chartSetAutoOffsets.Add("General", {False, False, False, False})
         chartSetEnable.Add("General", {True, False, True, True})
-        chartSetAttribs.Add("General", 1)
+        chartSetAttribs.Add("General", ATTRIB_STATUS)
         'will fake it and put these extracted parameters in the Status sets
 
 
@@ -128,8 +124,7 @@ Partial Module ParameterBuilder
         chartSetMap.Add("Radio", {0, 1, 2, 3, 4, 5})
         chartSetAutoOffsets.Add("Radio", {False, False, False, False, False, False})
         chartSetEnable.Add("Radio", {True, True, True, True, True, True})
-        ' As in the other Radio groups, the sum 4 + 4 is stored as 8.
-        chartSetAttribs.Add("Radio", 4 + 4)
+        chartSetAttribs.Add("Radio", 8)
 
     End Sub
 
@@ -148,7 +143,7 @@ Partial Module ParameterBuilder
         chartSetMap.Add("Attitude", {0, 1, 2})
         chartSetAutoOffsets.Add("Attitude", {False, False, False})
         chartSetEnable.Add("Attitude", {True, True, True})
-        chartSetAttribs.Add("Attitude", 0 + 16 + 4 + 2)
+        chartSetAttribs.Add("Attitude", 22)
 
 
         'Motor parameters 
@@ -160,7 +155,7 @@ Partial Module ParameterBuilder
         chartSetMap.Add("Motors", {0, 1, 2})
         chartSetAutoOffsets.Add("Motors", {False, False, False})
         chartSetEnable.Add("Motors", {True, True, True})
-        chartSetAttribs.Add("Motors", 1 + 8)
+        chartSetAttribs.Add("Motors", 9)
 
 
         'General parameters 
@@ -172,7 +167,7 @@ Partial Module ParameterBuilder
         chartSetMap.Add("General", {0, 1, 2, 3})
         chartSetAutoOffsets.Add("General", {False, False, False, False})
         chartSetEnable.Add("General", {True, False, True, True})
-        chartSetAttribs.Add("General", 1)
+        chartSetAttribs.Add("General", ATTRIB_STATUS)
         'will fake it and put these extracted parameters in the Status sets
 
 
@@ -187,8 +182,7 @@ Partial Module ParameterBuilder
         chartSetMap.Add("Radio", {0, 1, 2, 3, 4, 5})
         chartSetAutoOffsets.Add("Radio", {False, False, False, False, False, False})
         chartSetEnable.Add("Radio", {True, True, True, True, True, True})
-        ' As in comms 6, the sum 4 + 4 is stored as 8.
-        chartSetAttribs.Add("Radio", 4 + 4)
+        chartSetAttribs.Add("Radio", 8)
 
     End Sub
 
@@ -208,7 +202,7 @@ Partial Module ParameterBuilder
         chartSetMap.Add("Attitude", {0, 1, 2})
         chartSetAutoOffsets.Add("Attitude", {False, False, False})
         chartSetEnable.Add("Attitude", {True, True, True})
-        chartSetAttribs.Add("Attitude", 0 + 16 + 4 + 2)
+        chartSetAttribs.Add("Attitude", 22)
 
 
         'Motor parameters 
@@ -220,7 +214,7 @@ Partial Module ParameterBuilder
         chartSetMap.Add("Motors", {0, 1, 2})
         chartSetAutoOffsets.Add("Motors", {False, False, False})
         chartSetEnable.Add("Motors", {True, True, True})
-        chartSetAttribs.Add("Motors", 1 + 8)
+        chartSetAttribs.Add("Motors", 9)
 
 
         'General parameters 
@@ -232,7 +226,7 @@ Partial Module ParameterBuilder
         chartSetMap.Add("General", {0, 1, 2, 3})
         chartSetAutoOffsets.Add("General", {False, False, False, False})
         chartSetEnable.Add("General", {True, False, True, True})
-        chartSetAttribs.Add("General", 1)
+        chartSetAttribs.Add("General", ATTRIB_STATUS)
         'will fake it and put these extracted parameters in the Status sets
 
 
@@ -247,8 +241,7 @@ Partial Module ParameterBuilder
         chartSetMap.Add("Radio", {0, 1, 2, 3, 4, 5})
         chartSetAutoOffsets.Add("Radio", {False, False, False, False, False, False})
         chartSetEnable.Add("Radio", {True, True, True, True, True, True})
-        ' As in comms 6, the sum 4 + 4 is stored as 8.
-        chartSetAttribs.Add("Radio", 4 + 4)
+        chartSetAttribs.Add("Radio", 8)
 
         'Target Position parameters 
         '-------------------------------------------------------
@@ -260,9 +253,7 @@ Partial Module ParameterBuilder
         chartSetMap.Add("Target", {0, 1, 2})
         chartSetAutoOffsets.Add("Target", {False, False, False})
         chartSetEnable.Add("Target", {True, True, True})
-        ' 1 + 2 + 8 + 16 gives 27. The four terms are distinct bits, so each can be tested on its
-        ' own.
-        chartSetAttribs.Add("Target", 1 + 2 + 8 + 16)
+        chartSetAttribs.Add("Target", 27)
 
     End Sub
 

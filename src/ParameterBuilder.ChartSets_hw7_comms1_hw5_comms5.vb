@@ -85,7 +85,7 @@ Partial Module ParameterBuilder
         chartSetAutoOffsets.Add("General", New Boolean() {0, 0, 0})
         ' Pressure starts hidden, but its scale and offset are still set.
         chartSetEnable.Add("General", New Boolean() {1, 1, 0})
-        chartSetAttribs.Add("General", 1)
+        chartSetAttribs.Add("General", ATTRIB_STATUS)
 
     End Sub
 
@@ -120,7 +120,7 @@ Partial Module ParameterBuilder
         chartSetAutoOffsets.Add("General", New Boolean() {0, 0, 0, 0})
         ' Charge Used starts hidden. The other three signals in this set are shown.
         chartSetEnable.Add("General", New Boolean() {1, 0, 1, 1})
-        chartSetAttribs.Add("General", 1)
+        chartSetAttribs.Add("General", ATTRIB_STATUS)
 
         chartSetParameters.Add("Radio", New String() {"RC cmd Mode", "RC cmd Tilt", "RC cmd Pan", "RC cmd Roll Trim", "RC cmd Pan Rate", "RC cmd Tilt Rate"})
         chartSetScales.Add("Radio", New Double() {100, 100, 100, 100, 100, 100})
