@@ -23,7 +23,7 @@ Module Comms
     Private comPort As String
     Private connState As Boolean = False
     Private bsMode As Boolean = False
-    Private connType As Integer = 0
+    Private connType As Integer = CONN_NONE
     Private serviceClass As Guid = BluetoothService.SerialPort
     Private btAddr As BluetoothAddress
     Private connStream As IO.Stream
@@ -84,7 +84,7 @@ Module Comms
         Dim result As DialogResult = sbd.ShowDialog
         If Not result = Windows.Forms.DialogResult.OK Then
             btAddr = Nothing
-            ConnectionType = 0
+            ConnectionType = CONN_NONE
             RaiseEvent UpdateConnectionStatus()
             Exit Sub
         Else
@@ -99,7 +99,7 @@ Module Comms
         Dim result As DialogResult = scom.ShowDialog
         If Not result = Windows.Forms.DialogResult.OK Then
             SerialPortName = Nothing
-            ConnectionType = 0
+            ConnectionType = CONN_NONE
             RaiseEvent UpdateConnectionStatus()
             Exit Sub
         Else
@@ -142,7 +142,7 @@ Module Comms
                 Dim ssid As Wlan.Dot11Ssid = attributes.wlanAssociationAttributes.dot11Ssid
                 Dim networkName = Encoding.ASCII.GetString(ssid.SSID)
                 Console.WriteLine(">" + networkName)
-                If networkName.StartsWith("Priletor-") Then
+                If networkName.StartsWith(SSID_PREFIX) Then
                     For Each addr In ifs.NetworkInterface.GetIPProperties().UnicastAddresses
                         If addr.IsDnsEligible Then
                             Return New System.Net.IPEndPoint(addr.Address, 0)
@@ -151,14 +151,13 @@ Module Comms
                 End If
             End If
         Next
-        client = Nothing
         Return Nothing
     End Function
 
     Public Sub Connect()
 
         Select Case ConnectionType
-            Case 3          'WIFI
+            Case CONN_WIFI
                 Dim localEndPoint As EndPoint
                 localEndPoint = findAdapterWithSSIDPrefix
                 Try
@@ -267,7 +266,7 @@ Module Comms
     Public Sub Disconnect()
 
         Select Case ConnectionType
-            Case 3 'wifi
+            Case CONN_WIFI
                 If BackgroundWorker1.IsBusy Then
                     BackgroundWorker1.CancelAsync()
                 End If
@@ -318,7 +317,7 @@ Module Comms
     ''' </summary>
     Private Sub ServiceRx(ByVal rxbyte As Byte)
         Static rxbytes(512) As Byte
-        Static Protint As UInteger      'this is a byte
+        Static rxsum As UInteger
         Static rxctrl As Integer = 0
         Static rxcount As UShort = 0
         Static rxcountdn As UShort = 0
@@ -328,7 +327,7 @@ Module Comms
                 If rxbyte = &H51 Then
                     rxctrl = 1
                     rxcount = 0
-                    Protint = 0
+                    rxsum = 0
                 Else
                     RaiseEvent MsgText(Chr(rxbyte))
                 End If
@@ -357,7 +356,7 @@ Module Comms
                 End If
             Case 4
                 rxbytes(rxbdidx) = rxbyte
-                Protint += rxbyte
+                rxsum += rxbyte
                 rxbdidx += 1
                 rxcountdn += 1
                 If rxcountdn >= rxcount Then
@@ -369,7 +368,7 @@ Module Comms
                 ' Accepts when the checksum plus the low byte of the payload sum is 0xFF. Example:
                 ' payload 0x10 0x20 sums to 0x30, so the checksum must be 0xCF. On a mismatch the
                 ' frame is dropped silently.
-                If cksum8 + (Protint And &HFF) = &HFF Then
+                If cksum8 + (rxsum And &HFF) = &HFF Then
                     ' The payload is copied out, so handlers get their own array while rxbytes is
                     ' reused for the next frame.
                     Dim msg2bProcessed((rxcount - 1)) As Byte
@@ -385,7 +384,7 @@ Module Comms
     ''' </summary>
     Public Function GetByteOverConnection() As Integer
         Select Case ConnectionType
-            Case 3
+            Case CONN_WIFI
                 Try
                     Return connStreamWifi.ReadByte()
                 Catch ex As Exception
@@ -432,9 +431,7 @@ Module Comms
 
         nobtr = SerialPort1.BytesToRead
         Dim incpkt(nobtr - 1) As Byte
-        Dim bytesread As Integer = SerialPort1.Read(incpkt, 0, nobtr)
-
-        Dim responsestr As String = Nothing
+        SerialPort1.Read(incpkt, 0, nobtr)
 
 
         For Each b As Byte In incpkt
@@ -541,7 +538,7 @@ Module Comms
 
     Public Sub SendPacketOverConnection(ByVal packet() As Byte, ByVal length As Integer)
         Select Case ConnectionType
-            Case 3
+            Case CONN_WIFI
                 Try
                     connStreamWifi.Write(packet, 0, length)
                 Catch ex As Exception
