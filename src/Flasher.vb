@@ -41,37 +41,37 @@ Module Flasher
         Return UploadPacket(COMMAND_DOWNLOAD_FILE, command)
     End Function
     Public Function UploadPacket(ByVal command As Byte, ByVal data() As Byte) As Boolean
-        Dim packet2() As Byte
+        Dim packet() As Byte
         Dim length As Integer
         Dim checksum As UInteger = 0
 
         ' A frame is length byte, checksum byte, command byte, then data, so the length counts all
         ' of them: 5 data bytes give 8.
         length = data.Length + 3
-        ReDim packet2(length - 1)
+        ReDim packet(length - 1)
 
         ' 2047 and 4095 do not fit in a byte and go out as 240 and 241; any other length above 255
         ' raises OverflowException on the Byte assignment.
         If length = 2047 Then
-            packet2(0) = 240
+            packet(0) = 240
         ElseIf length = 4095 Then
-            packet2(0) = 241
+            packet(0) = 241
         Else
-            packet2(0) = length
+            packet(0) = length
         End If
 
-        packet2(2) = command
+        packet(2) = command
         ' The checksum is the sum of the command and data bytes modulo 256; command &H21 with data
         ' 01 02 gives &H24.
         checksum += command
 
         For i As Integer = 3 To length - 1
-            packet2(i) = data(i - 3)
-            checksum += packet2(i)
+            packet(i) = data(i - 3)
+            checksum += packet(i)
             checksum = checksum And &HFF
         Next i
-        packet2(1) = checksum
-        Comms.SendPacketOverConnection(packet2, length)
+        packet(1) = checksum
+        Comms.SendPacketOverConnection(packet, length)
         Return WaitAck()
     End Function
     ''' <summary>
@@ -80,42 +80,41 @@ Module Flasher
     ''' </summary>
     Public Function ReceivePacket(ByRef data() As Byte) As Boolean
         Dim state As Integer = 0
-        Dim stdout As Integer = 0
+        Dim rxbyte As Integer = 0
         Dim pktlen As Integer = 0
-        Dim cmd As Byte = 0
+        Dim rxchksum As Byte = 0
         Dim done As Boolean = False
         Dim len As Integer = 0
         Dim di As Integer = 0
         Dim chksum As UInteger = 0
 
         Do
-            stdout = Comms.GetByteOverConnection()
-            If stdout = -1 Then Return False
+            rxbyte = Comms.GetByteOverConnection()
+            If rxbyte = -1 Then Return False
             Select Case state
                 Case 0 ' waiting for length byte
                     ' Zero bytes before a frame are skipped.
-                    If stdout <> 0 Then
-                        pktlen = stdout
+                    If rxbyte <> 0 Then
+                        pktlen = rxbyte
                         state = 1 ' wait for checksum
                     End If
                 Case 1 ' waiting for checksum
-                    ' The byte after the length is the checksum, kept in cmd and compared once the
-                    ' frame is complete.
-                    cmd = stdout
+                    ' The byte after the length is the checksum, compared once the frame is complete.
+                    rxchksum = rxbyte
                     len = 2
                     chksum = 0
                     state = 2 ' get rest of packet
                 Case 2 ' get remaining bytes in packet
                     len += 1
-                    data(di) = stdout
+                    data(di) = rxbyte
                     di += 1
-                    chksum += CByte(stdout)
+                    chksum += rxbyte
                     If len = pktlen Then
                         done = True
                     End If
             End Select
         Loop Until done
-        If (chksum And &HFF) = cmd Then
+        If (chksum And &HFF) = rxchksum Then
             Return True
         End If
         Return False
