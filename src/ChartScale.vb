@@ -17,7 +17,7 @@ Public Class ChartScale
     ''' Pane of each trace: 0 is the top pane and 1 the bottom. Other values are never drawn, and
     ''' pane 1 traces are drawn only while Split is True.
     ''' </summary>
-    Dim panen As Integer() = {0, 0, 0, 0, 0, 0, 1, 1, 1, 1, 1, 1}
+    Dim tracePane As Integer() = {0, 0, 0, 0, 0, 0, 1, 1, 1, 1, 1, 1}
     Dim isSplit As Boolean = False
     Dim penScale As Pen = New Pen(Color.White, 1)
     Dim brushScale As SolidBrush = New SolidBrush(Color.White)
@@ -44,10 +44,10 @@ Public Class ChartScale
     ''' </summary>
     Default Public Property Pane(traceNumber As Integer) As Integer
         Get
-            Return panen(traceNumber)
+            Return tracePane(traceNumber)
         End Get
         Set(ByVal Value As Integer)
-            panen(traceNumber) = Value
+            tracePane(traceNumber) = Value
             Me.Invalidate()
         End Set
     End Property
@@ -160,7 +160,7 @@ Public Class ChartScale
         Dim totalVisible As Integer
         Dim paneNumber As Integer
         Dim n As Integer
-        Dim cc As Integer
+        Dim yRow As Integer
         Dim i As Integer
         Dim yPosMax As Integer
         Dim yPosMin As Integer
@@ -174,8 +174,8 @@ Public Class ChartScale
             totalVisible = 0
             For n = 0 To 11
                 ' Gathers this pane's visible traces into compact lists in trace order. Loop pane
-                ' 1 takes traces whose panen value is 0.
-                If showTrace(n) And (panen(n) = paneNumber - 1) Then
+                ' 1 takes traces whose tracePane value is 0.
+                If showTrace(n) And (tracePane(n) = paneNumber - 1) Then
                     ReDim Preserve datalog_Max(totalVisible)
                     ReDim Preserve datalog_Min(totalVisible)
                     ReDim Preserve datalog_c(totalVisible)
@@ -207,19 +207,19 @@ Public Class ChartScale
             End If
 
             yPosMax = marginY
-            cc = yPosMax
+            yRow = yPosMax
             If paneNumber = 2 Then
                 ' Height / 2 is a Double rounded to Integer. Height 231 with margin 1 gives 116 +
                 ' 1 = 117.
                 yPosMax = (Me.Height / 2) + marginY
-                cc = yPosMax
+                yRow = yPosMax
             End If
 
             If allPaneSame Then
                 brushScale.Color = colourAllSame
                 For i = 0 To totalVisible
                     If paneVisible(i) = True Then
-                        g.DrawString(maxAllPane.ToString(datalog_f(0)), fontScale, brushScale, Me.Width - 6, cc, sfScale)
+                        g.DrawString(maxAllPane.ToString(datalog_f(0)), fontScale, brushScale, Me.Width - 6, yRow, sfScale)
                         Exit For
                     End If
                 Next
@@ -227,19 +227,19 @@ Public Class ChartScale
                 For i = 0 To totalVisible
                     brushScale.Color = datalog_c(i)
                     If paneVisible(i) Then
-                        g.DrawString(datalog_Max(i).ToString(datalog_f(i)), fontScale, brushScale, Me.Width - 6, cc, sfScale)
+                        g.DrawString(datalog_Max(i).ToString(datalog_f(i)), fontScale, brushScale, Me.Width - 6, yRow, sfScale)
                     End If
-                    ' cc ends one spacing below the last label, so the bracket spans every row.
-                    cc = cc + spacingY
+                    ' yRow ends one spacing below the last label, so the bracket spans every row.
+                    yRow = yRow + spacingY
                 Next
             End If
             ' Bracket: a tick at the top, a vertical line at Width - 5, then a short tick where
             ' the rows end.
             g.DrawLine(penScale, Me.Width - 6, yPosMax, Me.Width - 1, yPosMax)
-            g.DrawLine(penScale, Me.Width - 5, yPosMax, Me.Width - 5, cc)
-            g.DrawLine(penScale, Me.Width - 6, cc, Me.Width - 5, cc)
+            g.DrawLine(penScale, Me.Width - 5, yPosMax, Me.Width - 5, yRow)
+            g.DrawLine(penScale, Me.Width - 6, yRow, Me.Width - 5, yRow)
 
-            ' Lower limits have their baseline at cc and stack upward from the bottom.
+            ' Lower limits have their baseline at yRow and stack upward from the bottom.
             sfScale.LineAlignment = StringAlignment.Far
 
             allPaneSame = True
@@ -255,19 +255,19 @@ Public Class ChartScale
             End If
 
             yPosMin = (Me.Height / 2) - marginY
-            cc = yPosMin
+            yRow = yPosMin
             ' When unsplit, or for the bottom pane, the scale ends at the control's last pixel
             ' row. The top pane of a split ends just above the middle.
             If paneNumber = 2 Or Not isSplit Then
                 yPosMin = Me.Height - 1 - marginY
-                cc = yPosMin
+                yRow = yPosMin
             End If
 
             If allPaneSame Then
                 brushScale.Color = colourAllSame
                 For i = 0 To totalVisible
                     If paneVisible(i) Then
-                        g.DrawString(minAllPane.ToString(datalog_f(0)), fontScale, brushScale, Me.Width - 6, cc, sfScale)
+                        g.DrawString(minAllPane.ToString(datalog_f(0)), fontScale, brushScale, Me.Width - 6, yRow, sfScale)
                         Exit For
                     End If
                 Next
@@ -275,14 +275,14 @@ Public Class ChartScale
                 For i = 0 To totalVisible
                     brushScale.Color = datalog_c(i)
                     If paneVisible(i) Then
-                        g.DrawString(datalog_Min(i).ToString(datalog_f(i)), fontScale, brushScale, Me.Width - 6, cc, sfScale)
+                        g.DrawString(datalog_Min(i).ToString(datalog_f(i)), fontScale, brushScale, Me.Width - 6, yRow, sfScale)
                     End If
-                    cc = cc - spacingY
+                    yRow = yRow - spacingY
                 Next
             End If
             g.DrawLine(penScale, Me.Width - 6, yPosMin, Me.Width - 1, yPosMin)
-            g.DrawLine(penScale, Me.Width - 5, yPosMin, Me.Width - 5, cc)
-            g.DrawLine(penScale, Me.Width - 6, cc, Me.Width - 5, cc)
+            g.DrawLine(penScale, Me.Width - 5, yPosMin, Me.Width - 5, yRow)
+            g.DrawLine(penScale, Me.Width - 6, yRow, Me.Width - 5, yRow)
         Next
 
     End Sub
