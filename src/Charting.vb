@@ -94,8 +94,7 @@ Public Class Charting
         CBShow.Enabled = True
         ' Setting Checked raises CBShow_CheckedChanged, so a trace change also raises ShowChanged
         ' whenever the value differs.
-        Dim checked As Boolean = SmartChart1.Chart1.Display(trace)
-        CBShow.Checked = checked
+        CBShow.Checked = SmartChart1.Chart1.Display(trace)
     End Sub
 
     Private Sub BtnStream_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnStream.Click
