@@ -7,7 +7,6 @@ Imports InTheHand.Windows.Forms
 Imports System.ComponentModel
 Imports System.IO.Ports
 Imports NativeWifi
-Imports System.Runtime.InteropServices
 Imports System.Text
 Imports System.Threading
 Imports System.Net

@@ -1,8 +1,5 @@
 Option Explicit On
 
-Imports System.IO.Ports
-
-
 Public Class Configuration
 
     ''' <summary>

@@ -1,6 +1,3 @@
-Imports System.Math
-
-
 Partial Module ParameterBuilder
 
 
