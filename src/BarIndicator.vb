@@ -223,7 +223,7 @@ Public Class BarIndicator
 #Region "Methods..."
 
 #Region "Events..."
-    Private Sub BarGraph_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
+    Private Sub BarIndicator_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         Dim g As Graphics = e.Graphics
         Dim heightControl As Integer = Height
         Dim widthControl As Integer = Width
@@ -279,7 +279,7 @@ Public Class BarIndicator
     ''' Alignment is set here, so text is right-aligned and vertically centred from the first paint
     ''' on.
     ''' </summary>
-    Private Sub BarGraph_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub BarIndicator_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         fsParameter.Alignment = StringAlignment.Far
         fsParameter.LineAlignment = StringAlignment.Center
 
