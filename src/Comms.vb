@@ -432,7 +432,6 @@ Module Comms
         Dim incpkt(nobtr - 1) As Byte
         SerialPort1.Read(incpkt, 0, nobtr)
 
-
         For Each b As Byte In incpkt
             ServiceRx(b)
         Next

@@ -99,7 +99,8 @@ Module Flasher
                         state = 1 ' wait for checksum
                     End If
                 Case 1 ' waiting for checksum
-                    ' The byte after the length is the checksum, compared once the frame is complete.
+                    ' The byte after the length is the checksum, compared once the frame is
+                    ' complete.
                     rxchksum = rxbyte
                     len = 2
                     chksum = 0
